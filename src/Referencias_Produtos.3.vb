@@ -56,141 +56,144 @@ erro:
         If CDate(diaa) > CDate("20/01/2025") Then
             MsgBox("Programa Expirado, verifique novas atualizações www.vertex.example/downloads")
         Else
-
-            Dim filtro_data As String = ""
-            filtro_data = Me.filtro_data("a.usu_datlib", Me.txtlanc.Text)
-
-            Dim medidas As String = ""
-
-            medidas = filtro_medida("diam_int", txtint.Text) & medidas
-            medidas = filtro_medida("diam_ext", txtext.Text) & medidas
-            medidas = filtro_medida("diam_ext2", txtext2.Text) & medidas
-            medidas = filtro_medida("altura_h", txtalt.Text) & medidas
-            medidas = filtro_medida("altura_h2", txtalt2.Text) & medidas
-
-
-            Dim filtro_ref As String = ""
-            Dim valores_filtro As New List(Of String)
-
-            Dim fff_se_mstr As String = txtref.Text
-            fff_se_mstr = Replace(Replace(Replace(Replace(Replace(fff_se_mstr, ",", ""), ".", ""), "-", ""), "/", ""), " ", "")
-
-            If (Trim(fff_se_mstr) <> "") Then
-                filtro_ref = " and ( (a.referencia1 like ?)  or (a.n_original2 like ?) or (a.referencia2 like ?) or (a.referencia3 like ?) or (a.referencia4 like ?) )  "
-                For n As Integer = 1 To 5
-                    valores_filtro.Add("%" & fff_se_mstr & "%")
-                Next
-            End If
-
-            If (Trim(txtarca.Text) <> "") Then
-                filtro_ref = filtro_ref & " and (a.codpro like ?)    "
-                valores_filtro.Add("%" & txtarca.Text & "%")
-            End If
-
-            If (Trim(txtmont.Text) <> "") Then
-                filtro_ref = filtro_ref & " and (a.montadora like ?)    "
-                valores_filtro.Add("%" & txtmont.Text & "%")
-            End If
-
-            If (Trim(txtaplica.Text) <> "") Then
-                filtro_ref = filtro_ref & " and ((a.aplica like ?)  or  (a.usu_modelocat like ?))    "
-                valores_filtro.Add("%" & txtaplica.Text & "%")
-                valores_filtro.Add("%" & txtaplica.Text & "%")
-            End If
-
-
-            Dim ordem_consulta As String = " a.ordem, a.codpro, a.usu_ref1 "
-
-            If (medidas <> "" And filtro_ref = "") Then
-                ordem_consulta = " a.diam_int,  a.diam_ext,  a.diam_ext2 , a.altura_h, a.altura_h2, a.ordem, a.codpro, a.usu_ref1"
-            End If
-
-            Dim cn2 As New OleDbConnection
-
-            cn2.ConnectionString = "Provider=Microsoft.Jet.OleDb.4.0; Data Source=" & Application.StartupPath & "\dat.xdat;Persist Security Info=False;Jet OLEDB:Database Password=YOUR_DB_PASSWORD"
-            cn2.Open()
-
-            Dim bnc_usu As String = "a.codpro as [Nº Arca], a.modelo as [Tipo],  a.linha as [Linha], a.usu_subgrupo as [Grupo], a.usu_ref1 as [Nº Ref Sabó], a.usu_ref2 as [Nº Ref Corteco], a.usu_ref3 as [Nº Ref DV1], a.usu_ref4 as [Nº Ref DV2],  a.montadora as [Montadora], a.N_ORIGINAL as [Nº Original], a.APLICA as  [Aplicação], a.usu_modelocat as [Modelo Apl], a.diam_int as [Ø Int], a.diam_ext as [Ø Ext], a.altura_h as [Altura], a.diam_ext2 as [Ø Ext2], a.altura_h2 as [Altura 2], a.usu_orient as [Estrias], a.usu_mp_curta as [Material]  , a.usu_datlib as [Lançamento]   , a.pk, a.clafis as [Ncm], a.CODBAR as [CodBar], a.pesbru as [Peso Kg] "
-
-            Dim APLICA As String = "SELECT " & bnc_usu & " from referencias a where a.codpro=a.codpro  " & filtro_ref & medidas & filtro_data & " order by " & ordem_consulta & " "
-
-            Try
-                With Cmd
-                    .CommandType = CommandType.Text
-                    .CommandText = APLICA
-                    .Connection = cn2
-                    .Parameters.Clear()
-                    For Each valor As String In valores_filtro
-                        .Parameters.AddWithValue("?", valor)
-                    Next
-                End With
-
-                With Da
-                    .SelectCommand = Cmd
-
-
-                    Dt = New DataTable
-                    .Fill(Dt)
-                    gridref.DataSource = Dt
-
-                End With
-            Catch ex As Exception
-                MsgBox(ex.Message)
-            End Try
-
-            Cmd.Cancel()
-            Cmd.Parameters.Clear()
-            cn2.Close()
-
-            Me.TXTQTD.Text = "Registros Localizados: 0"
-
-            Me.TXTQTD.Text = "Registros Localizados: " & gridref.RowCount.ToString
-
-
-            gridref.Columns(0).Width = 60
-            gridref.Columns(1).Width = 60
-            gridref.Columns(2).Width = 90
-            gridref.Columns(3).Width = 90
-            gridref.Columns(4).Width = 90
-            gridref.Columns(5).Width = 90
-
-
-            If var_especial = 1 Then
-                gridref.Columns(6).Visible = True
-                gridref.Columns(7).Visible = True
-            Else
-                gridref.Columns(6).Visible = False
-                gridref.Columns(7).Visible = False
-            End If
-
-            gridref.Columns(6).Visible = True
-
-            gridref.Columns(6).Width = 80
-            gridref.Columns(7).Width = 80
-
-
-
-            gridref.Columns(17).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
-            gridref.Columns(18).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
-            gridref.Columns(17).Width = 60
-            gridref.Columns(18).Width = 70
-
-            gridref.Columns(19).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
-            gridref.Columns(19).Width = 90
-
-            gridref.Columns(20).Visible = False
-
-            gridref.Columns(23).DefaultCellStyle.Format = "#0.0000"
-            gridref.Columns(23).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
-
-            For f As Integer = 12 To 16
-                gridref.Columns(f).DefaultCellStyle.Format = "#0.00"
-                gridref.Columns(f).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
-                gridref.Columns(f).Width = 50
-            Next
-
-
+            consulta_referencias()
         End If
+    End Sub
+
+    Private Sub consulta_referencias()
+
+        Dim filtro_data As String = ""
+        filtro_data = Me.filtro_data("a.usu_datlib", Me.txtlanc.Text)
+
+        Dim medidas As String = ""
+
+        medidas = filtro_medida("diam_int", txtint.Text) & medidas
+        medidas = filtro_medida("diam_ext", txtext.Text) & medidas
+        medidas = filtro_medida("diam_ext2", txtext2.Text) & medidas
+        medidas = filtro_medida("altura_h", txtalt.Text) & medidas
+        medidas = filtro_medida("altura_h2", txtalt2.Text) & medidas
+
+
+        Dim filtro_ref As String = ""
+        Dim valores_filtro As New List(Of String)
+
+        Dim fff_se_mstr As String = txtref.Text
+        fff_se_mstr = Replace(Replace(Replace(Replace(Replace(fff_se_mstr, ",", ""), ".", ""), "-", ""), "/", ""), " ", "")
+
+        If (Trim(fff_se_mstr) <> "") Then
+            filtro_ref = " and ( (a.referencia1 like ?)  or (a.n_original2 like ?) or (a.referencia2 like ?) or (a.referencia3 like ?) or (a.referencia4 like ?) )  "
+            For n As Integer = 1 To 5
+                valores_filtro.Add("%" & fff_se_mstr & "%")
+            Next
+        End If
+
+        If (Trim(txtarca.Text) <> "") Then
+            filtro_ref = filtro_ref & " and (a.codpro like ?)    "
+            valores_filtro.Add("%" & txtarca.Text & "%")
+        End If
+
+        If (Trim(txtmont.Text) <> "") Then
+            filtro_ref = filtro_ref & " and (a.montadora like ?)    "
+            valores_filtro.Add("%" & txtmont.Text & "%")
+        End If
+
+        If (Trim(txtaplica.Text) <> "") Then
+            filtro_ref = filtro_ref & " and ((a.aplica like ?)  or  (a.usu_modelocat like ?))    "
+            valores_filtro.Add("%" & txtaplica.Text & "%")
+            valores_filtro.Add("%" & txtaplica.Text & "%")
+        End If
+
+
+        Dim ordem_consulta As String = " a.ordem, a.codpro, a.usu_ref1 "
+
+        If (medidas <> "" And filtro_ref = "") Then
+            ordem_consulta = " a.diam_int,  a.diam_ext,  a.diam_ext2 , a.altura_h, a.altura_h2, a.ordem, a.codpro, a.usu_ref1"
+        End If
+
+        Dim cn2 As New OleDbConnection
+
+        cn2.ConnectionString = "Provider=Microsoft.Jet.OleDb.4.0; Data Source=" & Application.StartupPath & "\dat.xdat;Persist Security Info=False;Jet OLEDB:Database Password=YOUR_DB_PASSWORD"
+        cn2.Open()
+
+        Dim bnc_usu As String = "a.codpro as [Nº Arca], a.modelo as [Tipo],  a.linha as [Linha], a.usu_subgrupo as [Grupo], a.usu_ref1 as [Nº Ref Sabó], a.usu_ref2 as [Nº Ref Corteco], a.usu_ref3 as [Nº Ref DV1], a.usu_ref4 as [Nº Ref DV2],  a.montadora as [Montadora], a.N_ORIGINAL as [Nº Original], a.APLICA as  [Aplicação], a.usu_modelocat as [Modelo Apl], a.diam_int as [Ø Int], a.diam_ext as [Ø Ext], a.altura_h as [Altura], a.diam_ext2 as [Ø Ext2], a.altura_h2 as [Altura 2], a.usu_orient as [Estrias], a.usu_mp_curta as [Material]  , a.usu_datlib as [Lançamento]   , a.pk, a.clafis as [Ncm], a.CODBAR as [CodBar], a.pesbru as [Peso Kg] "
+
+        Dim APLICA As String = "SELECT " & bnc_usu & " from referencias a where a.codpro=a.codpro  " & filtro_ref & medidas & filtro_data & " order by " & ordem_consulta & " "
+
+        Try
+            With Cmd
+                .CommandType = CommandType.Text
+                .CommandText = APLICA
+                .Connection = cn2
+                .Parameters.Clear()
+                For Each valor As String In valores_filtro
+                    .Parameters.AddWithValue("?", valor)
+                Next
+            End With
+
+            With Da
+                .SelectCommand = Cmd
+
+
+                Dt = New DataTable
+                .Fill(Dt)
+                gridref.DataSource = Dt
+
+            End With
+        Catch ex As Exception
+            MsgBox(ex.Message)
+        End Try
+
+        Cmd.Cancel()
+        Cmd.Parameters.Clear()
+        cn2.Close()
+
+        Me.TXTQTD.Text = "Registros Localizados: 0"
+
+        Me.TXTQTD.Text = "Registros Localizados: " & gridref.RowCount.ToString
+
+
+        gridref.Columns(0).Width = 60
+        gridref.Columns(1).Width = 60
+        gridref.Columns(2).Width = 90
+        gridref.Columns(3).Width = 90
+        gridref.Columns(4).Width = 90
+        gridref.Columns(5).Width = 90
+
+
+        If var_especial = 1 Then
+            gridref.Columns(6).Visible = True
+            gridref.Columns(7).Visible = True
+        Else
+            gridref.Columns(6).Visible = False
+            gridref.Columns(7).Visible = False
+        End If
+
+        gridref.Columns(6).Visible = True
+
+        gridref.Columns(6).Width = 80
+        gridref.Columns(7).Width = 80
+
+
+
+        gridref.Columns(17).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
+        gridref.Columns(18).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
+        gridref.Columns(17).Width = 60
+        gridref.Columns(18).Width = 70
+
+        gridref.Columns(19).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
+        gridref.Columns(19).Width = 90
+
+        gridref.Columns(20).Visible = False
+
+        gridref.Columns(23).DefaultCellStyle.Format = "#0.0000"
+        gridref.Columns(23).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
+
+        For f As Integer = 12 To 16
+            gridref.Columns(f).DefaultCellStyle.Format = "#0.00"
+            gridref.Columns(f).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
+            gridref.Columns(f).Width = 50
+        Next
+
     End Sub
 
     Private Sub Referencias_Produtos_AutoSizeChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.AutoSizeChanged

@@ -1,0 +1,60 @@
+Imports System.IO
+Imports System.Reflection
+Imports Mono.Data.Sqlite
+
+''' <summary>
+''' What the tests share: the window made as the program makes it, its private handlers called by name, and the
+''' message boxes that a call opens answered and recorded.
+''' </summary>
+Module Janela
+
+    Public Function NovaJanela() As Referencias_Produtos
+        Dim app As New Global.welriza.My.MyApplication()
+        Chama(app, "OnCreateMainForm")
+        Return app.GetType().GetProperty("MainForm", BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).GetValue(app)
+    End Function
+
+    ''' <summary>Makes dat.xdat (or another file) beside the program from the schema and the sample rows.</summary>
+    Public Function NovoBanco(Optional arquivo As String = "dat.xdat") As String
+        Dim caminho = Path.Combine(Application.StartupPath, arquivo)
+        File.Delete(caminho)
+        Using conexao As New SqliteConnection("Data Source=" & caminho)
+            conexao.Open()
+            Using comando As New SqliteCommand(File.ReadAllText("schema.sql") & File.ReadAllText("amostra.sql"), conexao)
+                comando.ExecuteNonQuery()
+            End Using
+        End Using
+        Return caminho
+    End Function
+
+    Public Function Chama(alvo As Object, metodo As String, ParamArray args() As Object) As Object
+        Return alvo.GetType().GetMethod(metodo, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).Invoke(alvo, args)
+    End Function
+
+    ''' <summary>Calls a control's handler as a click does: (sender, EventArgs.Empty).</summary>
+    Public Sub Clica(janela As Referencias_Produtos, handler As String)
+        Chama(janela, handler, janela, EventArgs.Empty)
+    End Sub
+
+    ''' <summary>Runs acao and answers each message box that it shows with resposta; returns their texts.</summary>
+    Public Function Mensagens(acao As Action, Optional resposta As DialogResult = DialogResult.OK) As List(Of String)
+        Dim vistas As New List(Of String)
+        Dim relogio As New Timer With {.Interval = 50}
+        AddHandler relogio.Tick,
+            Sub()
+                For Each caixa As Form In Application.OpenForms.Cast(Of Form).ToList()
+                    If caixa.GetType().Name = "MessageBoxForm" AndAlso caixa.Visible AndAlso caixa.DialogResult = DialogResult.None Then
+                        vistas.Add(caixa.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(caixa))
+                        caixa.DialogResult = resposta
+                    End If
+                Next
+            End Sub
+        relogio.Start()
+        Try
+            acao()
+        Finally
+            relogio.Dispose()
+        End Try
+        Return vistas
+    End Function
+End Module
