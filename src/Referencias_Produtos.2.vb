@@ -363,7 +363,7 @@ sem:
         Dim tempo As String = System.IO.Path.GetTempPath()
         Dim www2 As New WebClient()
         www2.CachePolicy = New System.Net.Cache.RequestCachePolicy(Net.Cache.RequestCacheLevel.NoCacheNoStore)
-        www2.DownloadFile("http://192.168.1.250/catalogo/downloads/CATALOGO/instalador_welriza.exe", tempo & "instalador_welriza.exe")
+        www2.DownloadFile("http://" & My.Settings.servidor_lan & "/catalogo/downloads/CATALOGO/instalador_welriza.exe", tempo & "instalador_welriza.exe")
         GoTo naoerro
 volta_erro:
         var = 1

@@ -1,7 +1,7 @@
 # Sourced by start.sh and tests/run.sh: what the program needs around it on this machine.
 # - The catalogue server's stand-in: stubs/www served as static files on 127.0.0.1:80 (python3 -m http.server), with
-#   catalogo.example pointed at 127.0.0.1 in /etc/hosts; its databases (schema and sample rows) and the installer's
-#   stand-in are made here when missing.
+#   catalogo.example pointed at 127.0.0.1 in /etc/hosts; its databases (schema and sample rows), their date and the
+#   installer's stand-in are made here when missing.
 # - A display (Xvfb :99) where none is set; the explorer stand-in first on PATH; the culture and Mono's path mapping
 #   that the code's dd/MM/yyyy dates and backslash paths need.
 raiz="$(cd "$(dirname "${BASH_SOURCE[0]}")/.." && pwd)"
@@ -10,6 +10,8 @@ grep -q " catalogo.example" /etc/hosts || echo "127.0.0.1 catalogo.example" >> /
 for banco in dat.xdat dat2.xdat; do
   [ -f "$www/$banco" ] || cat "$raiz/src/schema.sql" "$raiz/stubs/amostra.sql" | sqlite3 "$www/$banco"
 done
+# The served database's date: when it was published, a second after any dat.xdat that the build has just made.
+[ -f "$www/versao_banco.txt" ] || { sleep 1; date +"%d/%m/%Y %H:%M:%S" > "$www/versao_banco.txt"; }
 if [ ! -f "$www/instalador_welriza.exe" ]; then
   dotnet build "$raiz/stubs/instalador/instalador.vbproj" -nologo -v q -o "$raiz/stubs/instalador/bin"
   cp "$raiz/stubs/instalador/bin/instalador_welriza.exe" "$www/"

@@ -9,6 +9,8 @@ Imports Mono.Data.Sqlite
 Module Janela
 
     Public Function NovaJanela() As Referencias_Produtos
+        ' As under Application.Run, asynchronous work reports back on the window's thread.
+        Threading.SynchronizationContext.SetSynchronizationContext(New WindowsFormsSynchronizationContext())
         Dim app As New Global.welriza.My.MyApplication()
         Chama(app, "OnCreateMainForm")
         Return app.GetType().GetProperty("MainForm", BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).GetValue(app)
@@ -27,9 +29,29 @@ Module Janela
         Return caminho
     End Function
 
+    ''' <summary>The window shown, its Load run, the expiry message that Load meets answered.</summary>
+    Public Function JanelaAberta() As Referencias_Produtos
+        Dim janela = NovaJanela()
+        Mensagens(Sub() janela.Show())
+        Return janela
+    End Function
+
     Public Function Chama(alvo As Object, metodo As String, ParamArray args() As Object) As Object
         Return alvo.GetType().GetMethod(metodo, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).Invoke(alvo, args)
     End Function
+
+    Public Function Campo(alvo As Object, nome As String) As Object
+        Return alvo.GetType().GetField(nome, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(alvo)
+    End Function
+
+    ''' <summary>Lets the window's messages run until feito holds, for ten seconds at most.</summary>
+    Public Sub Espera(feito As Func(Of Boolean))
+        Dim limite = Now.AddSeconds(10)
+        While Not feito() AndAlso Now < limite
+            Application.DoEvents()
+            Threading.Thread.Sleep(20)
+        End While
+    End Sub
 
     ''' <summary>Calls a control's handler as a click does: (sender, EventArgs.Empty).</summary>
     Public Sub Clica(janela As Referencias_Produtos, handler As String)
