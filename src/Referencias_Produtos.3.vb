@@ -230,7 +230,7 @@ erro:
         ToolTip1.SetToolTip(Me.txtalt2, "Utilize traço '-' para indicar um intervalo" & vbLf & "Digite Apenas Números")
         ToolTip1.SetToolTip(Me.GroupBox1, "Utilize traço '-' para indicar um intervalo" & vbLf & "Digite Apenas Números")
 
-        Me.CarregaDados()
+        verifica_chave()
         Application.DoEvents()
 
         ver_versao_txt()

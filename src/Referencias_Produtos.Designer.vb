@@ -147,6 +147,7 @@ Partial Class Referencias_Produtos
         DataGridViewCellStyle2.WrapMode = System.Windows.Forms.DataGridViewTriState.[False]
         Me.gridref.DefaultCellStyle = DataGridViewCellStyle2
         resources.ApplyResources(Me.gridref, "gridref")
+        Me.gridref.ContextMenuStrip = Me.ContextMenuStrip1
         Me.gridref.MultiSelect = False
         Me.gridref.Name = "gridref"
         Me.gridref.ReadOnly = True

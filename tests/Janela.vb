@@ -58,15 +58,22 @@ Module Janela
         Chama(janela, handler, janela, EventArgs.Empty)
     End Sub
 
-    ''' <summary>Runs acao and answers each message box that it shows with resposta; returns their texts.</summary>
-    Public Function Mensagens(acao As Action, Optional resposta As DialogResult = DialogResult.OK) As List(Of String)
+    ''' <summary>
+    ''' Runs acao and answers each modal box that it opens (message box, InputBox, save dialog) with resposta, typing
+    ''' texto into an InputBox; returns the message boxes' texts and the other boxes' titles.
+    ''' </summary>
+    Public Function Mensagens(acao As Action, Optional resposta As DialogResult = DialogResult.OK, Optional texto As String = "") As List(Of String)
         Dim vistas As New List(Of String)
         Dim relogio As New Timer With {.Interval = 50}
         AddHandler relogio.Tick,
             Sub()
                 For Each caixa As Form In Application.OpenForms.Cast(Of Form).ToList()
-                    If caixa.GetType().Name = "MessageBoxForm" AndAlso caixa.Visible AndAlso caixa.DialogResult = DialogResult.None Then
-                        vistas.Add(caixa.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(caixa))
+                    If caixa.Modal AndAlso caixa.Visible AndAlso caixa.DialogResult = DialogResult.None Then
+                        Dim mensagem = caixa.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
+                        vistas.Add(If(mensagem Is Nothing, caixa.Text, mensagem.GetValue(caixa)))
+                        For Each entrada In caixa.Controls.OfType(Of TextBox)()
+                            entrada.Text = texto
+                        Next
                         caixa.DialogResult = resposta
                     End If
                 Next
