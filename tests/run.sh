@@ -1,11 +1,10 @@
 #!/usr/bin/env bash
 # The project's test command: builds the program and its tests, brings up the stand-ins (stubs/env.sh), then runs
-# the tests under Mono one at a time. The xunit console runs from the tests' own folder, so that
-# Application.StartupPath, where dat.xdat and key.txt are looked for, is that folder.
+# the tests under Mono one at a time. The xunit console runs from the tests' own folder (the build copies it there),
+# so that Application.StartupPath, where dat.xdat and key.txt are looked for, is that folder.
 set -e
 cd "$(dirname "$0")/.."
 dotnet build tests/welriza.Tests.vbproj -nologo -v q
 source stubs/env.sh
 cd tests/bin/Debug/net48
-cp ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/* .
 mono xunit.console.exe welriza.Tests.dll -parallel none "$@"
