@@ -30,7 +30,6 @@ Public Class CadastroTests
 
     <Fact>
     Public Sub PainelDoSerialFechaVazioOuGravaERecusa()
-        File.WriteAllText(Chave, "Cliente" & vbLf)
         NovoBanco()
         Using janela = JanelaAberta()
             Assert.False(janela.Group_FORMULA.Visible)

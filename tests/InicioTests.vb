@@ -2,7 +2,7 @@ Public Class InicioTests
 
     <Fact>
     Public Sub JanelaAbreMaximizadaComVersaoTextosELugares()
-        IO.File.WriteAllText(IO.Path.Combine(Application.StartupPath, "key.txt"), "Cliente" & vbLf)
+        Registra()
         Dim janela = NovaJanela()
         Assert.Equal(FormWindowState.Maximized, janela.WindowState)
         Dim vistas = Mensagens(Sub() janela.Show())

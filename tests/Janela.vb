@@ -29,12 +29,18 @@ Module Janela
         Return caminho
     End Function
 
-    ''' <summary>The window shown, its Load run, the expiry message that Load meets answered.</summary>
+    ''' <summary>A registered user's window shown, its Load run, the expiry message that Load meets answered.</summary>
     Public Function JanelaAberta() As Referencias_Produtos
+        Registra()
         Dim janela = NovaJanela()
         Mensagens(Sub() janela.Show())
         Return janela
     End Function
+
+    ''' <summary>key.txt beside the program, as a registration leaves it.</summary>
+    Public Sub Registra()
+        File.WriteAllText(Path.Combine(Application.StartupPath, "key.txt"), "Cliente" & vbLf)
+    End Sub
 
     Public Function Chama(alvo As Object, metodo As String, ParamArray args() As Object) As Object
         Return alvo.GetType().GetMethod(metodo, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).Invoke(alvo, args)
