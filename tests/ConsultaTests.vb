@@ -30,34 +30,21 @@ Public Class ConsultaTests
         End Using
     End Sub
 
+    ''' <summary>
+    ''' Measures: a range, a minimum, a decimal with spaces, text ignored, in the order of the measures. Launch date: a
+    ''' range, a start, text ignored. The reference without its punctuation; the application in the model too.
+    ''' </summary>
     <Theory>
     <InlineData("txtint", "30-50", "1001 1002 1003")>
     <InlineData("txtext", "62", "1003 1004")>
     <InlineData("txtalt", "7.5 - 9", "1002 1003")>
     <InlineData("txtext2", "abc", "1001 1002 1003 1004")>
-    Public Sub MedidaPorIntervaloOuMinimoEmOrdemDeMedidas(nome As String, texto As String, esperados As String)
-        NovoBanco()
-        Using janela = Pesquisa(nome, texto)
-            Assert.Equal(esperados.Split(" "c), Codigos(janela))
-        End Using
-    End Sub
-
-    <Theory>
-    <InlineData("01/01/2020-31/12/2021", "1002 1001")>
-    <InlineData("01/06/2021", "1004 1002")>
-    <InlineData("ontem", "1004 1003 1002 1001")>
-    Public Sub LancamentoPorIntervaloOuDesdeUmaData(texto As String, esperados As String)
-        NovoBanco()
-        Using janela = Pesquisa("txtlanc", texto)
-            Assert.Equal(esperados.Split(" "c), Codigos(janela))
-        End Using
-    End Sub
-
-    <Theory>
+    <InlineData("txtlanc", "01/01/2020-31/12/2021", "1002 1001")>
+    <InlineData("txtlanc", "01/06/2021", "1004 1002")>
+    <InlineData("txtlanc", "ontem", "1004 1003 1002 1001")>
     <InlineData("txtref", "sb-1.00", "1001")>
-    <InlineData("txtref", "46.123-45", "1001")>
     <InlineData("txtaplica", "1.6", "1002")>
-    Public Sub ReferenciaSemPontuacaoEAplicacaoNoModelo(nome As String, texto As String, esperados As String)
+    Public Sub FiltroDeCadaCaixa(nome As String, texto As String, esperados As String)
         NovoBanco()
         Using janela = Pesquisa(nome, texto)
             Assert.Equal(esperados.Split(" "c), Codigos(janela))

@@ -8,13 +8,20 @@ Public Class ServidorTests
     Private Shared ReadOnly DataAntiga As New Date(2020, 1, 1)
     Private Const Expirado As String = "Programa Expirado, verifique novas atualizações www.vertex.example/downloads"
 
+    ''' <summary>Makes a dat.xdat older than the served database and returns its bytes.</summary>
+    Private Shared Function BancoAntigo() As Byte()
+        Dim arquivo = NovoBanco()
+        File.SetLastWriteTime(arquivo, DataAntiga)
+        Return File.ReadAllBytes(arquivo)
+    End Function
+
     Private Shared Function Servido(arquivo As String) As Byte()
         Return New WebClient().DownloadData(Catalogo & arquivo)
     End Function
 
     <Fact>
     Public Sub InicioAvisaProgramaEBancoNovos()
-        File.SetLastWriteTime(NovoBanco(), DataAntiga)
+        BancoAntigo()
         Using janela = NovaJanela()
             Chama(janela, "ver_versao_txt")
             Assert.StartsWith("Existe nova versão click aqui." & vbLf, janela.lbversao.Text)
@@ -41,8 +48,7 @@ Public Class ServidorTests
 
     <Fact>
     Public Sub CliqueComBancoNovoBaixaETrocaODatXdat()
-        Dim antigo = File.ReadAllBytes(NovoBanco())
-        File.SetLastWriteTime(Path.Combine(Application.StartupPath, "dat.xdat"), DataAntiga)
+        Dim antigo = BancoAntigo()
         For Each velho In Directory.GetFiles(Application.StartupPath, "dat*-*.xdat")
             File.Delete(velho)
         Next
@@ -66,8 +72,7 @@ Public Class ServidorTests
 
     <Fact>
     Public Sub FecharDuranteODownloadCancela()
-        Dim antigo = File.ReadAllBytes(NovoBanco())
-        File.SetLastWriteTime(Path.Combine(Application.StartupPath, "dat.xdat"), DataAntiga)
+        Dim antigo = BancoAntigo()
         Using janela = JanelaAberta()
             Dim vistas = Mensagens(Sub()
                                        Clica(janela, "lbversao_Click")
