@@ -30,11 +30,18 @@ Public Class ExcelPasta
     End Function
 
     Public Sub SaveAs(arquivo As Object, Optional FileFormat As Object = Nothing)
+        Dim celulas = planilha.Valores
+        Dim ultimaLinha = If(celulas.Count = 0, 0, celulas.Keys.Max(Function(c) c.Item1))
+        Dim ultimaColuna = If(celulas.Count = 0, 0, celulas.Keys.Max(Function(c) c.Item2))
         Dim linhas As New List(Of String)
-        For linha = 1 To planilha.Valores.Keys.Select(Function(c) c.Item1).DefaultIfEmpty(0).Max()
-            Dim l = linha
-            linhas.Add(String.Join(vbTab, Enumerable.Range(1, planilha.Valores.Keys.Max(Function(c) c.Item2)).Select(
-                Function(coluna) Convert.ToString(If(planilha.Valores.ContainsKey(Tuple.Create(l, coluna)), planilha.Valores(Tuple.Create(l, coluna)), "")))))
+        For linha = 1 To ultimaLinha
+            Dim valores As New List(Of String)
+            For coluna = 1 To ultimaColuna
+                Dim valor As Object = Nothing
+                celulas.TryGetValue(Tuple.Create(linha, coluna), valor)
+                valores.Add(Convert.ToString(valor))
+            Next
+            linhas.Add(String.Join(vbTab, valores))
         Next
         File.WriteAllLines(CStr(arquivo), linhas)
     End Sub

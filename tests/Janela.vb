@@ -16,9 +16,9 @@ Module Janela
         Return app.GetType().GetProperty("MainForm", BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).GetValue(app)
     End Function
 
-    ''' <summary>Makes dat.xdat (or another file) beside the program from the schema and the sample rows.</summary>
-    Public Function NovoBanco(Optional arquivo As String = "dat.xdat") As String
-        Dim caminho = Path.Combine(Application.StartupPath, arquivo)
+    ''' <summary>Makes dat.xdat beside the program from the schema and the sample rows.</summary>
+    Public Function NovoBanco() As String
+        Dim caminho = Path.Combine(Application.StartupPath, "dat.xdat")
         File.Delete(caminho)
         Using conexao As New SqliteConnection("Data Source=" & caminho)
             conexao.Open()
