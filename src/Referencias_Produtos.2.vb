@@ -19,6 +19,7 @@ Partial Public Class Referencias_Produtos
             velocidadeMedia = 0
             contadorLoop = 0
             contadorByte = 0
+            ProgressBar1.Maximum = 100
             ProgressBar1.Value = 0
 
 

@@ -22,7 +22,7 @@ Partial Public Class Referencias_Produtos
 
         System.Windows.Forms.Application.DoEvents()
         Me.Refresh()
-        ProgressBar1.Minimum = 1
+        ProgressBar1.Minimum = 0
         ' The header loop adds at most 24 steps and the body adds at most 24 per row, so the bar
         ' fills exactly when the grid has 24 or more columns. For example, 10 rows give a maximum
         ' of 265: start at 1, plus 24, plus 240.

@@ -46,13 +46,17 @@ Public Class ServidorTests
         End Using
     End Sub
 
-    <Fact>
-    Public Sub CliqueComBancoNovoBaixaETrocaODatXdat()
+    ''' <summary>Also after an export, which sets the shared progress bar's range for itself.</summary>
+    <Theory>
+    <InlineData(False)>
+    <InlineData(True)>
+    Public Sub CliqueComBancoNovoBaixaETrocaODatXdat(depoisDeExportar As Boolean)
         Dim antigo = BancoAntigo()
         For Each velho In Directory.GetFiles(Application.StartupPath, "dat*-*.xdat")
             File.Delete(velho)
         Next
         Using janela = JanelaAberta()
+            If depoisDeExportar Then Assert.Equal({"Salvar"}, Mensagens(Sub() Clica(janela, "Button9_Click")))
             Dim vistas = Mensagens(Sub()
                                        Clica(janela, "lbversao_Click")
                                        Assert.True(janela.GroupCarreg.Visible)
