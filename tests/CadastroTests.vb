@@ -2,7 +2,6 @@ Imports System.IO
 
 ''' <summary>Registration, the serial panel and the serial generator (key.txt beside the program).</summary>
 Public Class CadastroTests
-    Private Const Expirado As String = "Programa Expirado, verifique novas atualizações www.vertex.example/downloads"
     Private Shared ReadOnly Chave As String = Path.Combine(Application.StartupPath, "key.txt")
 
     <Fact>

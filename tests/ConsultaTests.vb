@@ -10,7 +10,7 @@ Public Class ConsultaTests
         For i = 0 To nomesETextos.Length - 1 Step 2
             Dim caixa = janela.Controls.Find(nomesETextos(i), True)(0)
             Dim texto = nomesETextos(i + 1)
-            Assert.Equal({"Programa Expirado, verifique novas atualizações www.vertex.example/downloads"}, Mensagens(Sub() caixa.Text = texto))
+            Assert.Equal({Expirado}, Mensagens(Sub() caixa.Text = texto))
         Next
         Assert.Equal(0, janela.gridref.RowCount)
         Chama(janela, "consulta_referencias")

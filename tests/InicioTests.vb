@@ -8,7 +8,7 @@ Public Class InicioTests
         Dim vistas = Mensagens(Sub() janela.Show())
         Try
             Assert.Equal("Catálogo VERTEX    Conversão de Produtos / Referências   versão: 1.0.0.0", janela.Text)
-            Assert.Equal({"Programa Expirado, verifique novas atualizações www.vertex.example/downloads"}, vistas)
+            Assert.Equal({Expirado}, vistas)
             Assert.Equal("Medidas", janela.ToolTip1.ToolTipTitle)
             Assert.StartsWith("Utilize traço '-'", janela.ToolTip1.GetToolTip(janela.txtalt2))
             Assert.Contains("dd/mm/aaaa", janela.ToolTip3.GetToolTip(janela.txtlanc))

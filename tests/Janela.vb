@@ -7,6 +7,8 @@ Imports Mono.Data.Sqlite
 ''' message boxes that a call opens answered and recorded.
 ''' </summary>
 Module Janela
+    ''' <summary>The message that every search meets: the program expired on 20/01/2025.</summary>
+    Public Const Expirado As String = "Programa Expirado, verifique novas atualizações www.vertex.example/downloads"
 
     Public Function NovaJanela() As Referencias_Produtos
         ' As under Application.Run, asynchronous work reports back on the window's thread.

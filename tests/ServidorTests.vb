@@ -6,7 +6,6 @@ Public Class ServidorTests
     Private Const Catalogo As String = "http://catalogo.example/catalogo/downloads/CATALOGO/"
     ''' <summary>A date before the served database's (versao_banco.txt, written when the stand-in started).</summary>
     Private Shared ReadOnly DataAntiga As New Date(2020, 1, 1)
-    Private Const Expirado As String = "Programa Expirado, verifique novas atualizações www.vertex.example/downloads"
 
     ''' <summary>Makes a dat.xdat older than the served database and returns its bytes.</summary>
     Private Shared Function BancoAntigo() As Byte()
