@@ -117,13 +117,18 @@ Partial Public Class Referencias_Produtos
         If e.Cancelled Then
             lbdown.Text = "Status: Cancelado."
         Else
+            ' A failed download, or an old dat.xdat that can't be renamed, or a new one that can't take its name, ends
+            ' in ferrotroca: the error is shown and nothing reports success. A missing old dat.xdat is not an error.
+            On Error GoTo ferrotroca
+            If e.Error IsNot Nothing Then Throw e.Error
 
             lbdown.Text = "Status: Concluído !"
 
             Dim dat As String
             dat = Replace(Replace(Format(Date.Now, "dd/MM/yyyy HH:mm:ss"), "/", "-"), ":", ".")
-            My.Computer.FileSystem.RenameFile(vcaminho & "dat.xdat", "dat" & dat & ".xdat")
+            If File.Exists(vcaminho & "dat.xdat") Then My.Computer.FileSystem.RenameFile(vcaminho & "dat.xdat", "dat" & dat & ".xdat")
             My.Computer.FileSystem.RenameFile(vcaminho & "dat2.xdat", "dat.xdat")
+            On Error GoTo ferrodown
 
             lbversao.UseWaitCursor = False
             GroupCarreg.Visible = False
@@ -143,6 +148,7 @@ Partial Public Class Referencias_Produtos
             CarregaDados()
 
         End If
+fimdown:
         If timerID.ToInt32() > 0 Then
             SystemEvents.KillTimer(timerID)
             timerID = Nothing
@@ -150,6 +156,10 @@ Partial Public Class Referencias_Produtos
         Exit Sub
 ferrodown:
         Resume Next
+ferrotroca:
+        lbdown.Text = "Status: Falhou !"
+        MsgBox(Err.Number & " - " & Err.Description)
+        Resume fimdown
     End Sub
     Public Sub pegaDownloadEmProgresso(ByVal sender As Object, ByVal e As DownloadProgressChangedEventArgs)
 
@@ -312,6 +322,7 @@ sem:
             GroupCarreg.Visible = False
 
         End Try
+        CONN.Close()
 
         ProgressBar1.Value = ProgressBar1.Value + 5
         GroupCarreg.Visible = False
@@ -345,6 +356,7 @@ sem:
             GroupCarreg.Visible = False
 
         End Try
+        CONN.Close()
 
         ProgressBar1.Value = ProgressBar1.Value + 5
         GroupCarreg.Visible = False
@@ -400,8 +412,8 @@ naoerro2:
 
         Return (opcao)
 tres_erros:
-        If var = 0 Then GoTo volta_erro
-        If var = 1 Then GoTo volta_erro2
+        If var = 0 Then Resume volta_erro
+        If var = 1 Then Resume volta_erro2
         opcao = 1
         MsgBox("Impossível Atualizar automaticamente, por favor visite o site www.catalogo.example na area de downloads e baixe a nova versão")
         Return (opcao)

@@ -141,6 +141,8 @@ erro:
             End With
         Catch ex As Exception
             MsgBox(ex.Message)
+            cn2.Close()
+            Exit Sub
         End Try
 
         Cmd.Cancel()

@@ -5,7 +5,8 @@ Partial Public Class Referencias_Produtos
     Private Sub ToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem1.Click
         Dim str As String = "", sql2 As String = "", str2 As String = ""
         If Me.gridref.ColumnCount < 0 Then Exit Sub
-        If Me.gridref.RowCount < 0 Then Exit Sub
+        If Me.gridref.RowCount < 1 Then Exit Sub
+        If Me.gridref.SelectedRows.Count < 1 Then Exit Sub
 
         txtpk.Text = Me.gridref.CurrentRow.Cells(19).Value.ToString()
 
@@ -36,8 +37,8 @@ Partial Public Class Referencias_Produtos
                 str2 = "<b>N Dranotra:</b> " & row.Cells(0).Value & "<br><b>Mod:</b> " & row.Cells(1).Value & "<br><b>N RefSB:</b> " & row.Cells(4).Value & "<br><b>N RefCT:</b> " & row.Cells(5).Value & "<br><b>N RefDV:</b> " & row.Cells(6).Value & " / " & row.Cells(7).Value & "<br><b>Montadora:</b> " & row.Cells(8).Value & "<br><b>N Original:</b> " & row.Cells(9).Value & "<br><b>Aplicação:</b> " & row.Cells(10).Value & "<br><b>Apl. Mod:</b> " & row.Cells(11).Value & "<br><b>Medida(Int, Ext, Alt):</b> " & row.Cells(12).Value & " x " & row.Cells(13).Value & " x " & row.Cells(14).Value & "<br><br>" & str2
                 gridref.Rows.Remove(row)
             Next
-            ' Drops the trailing comma left by the loop. This assumes at least one selected row,
-            ' because an empty list gives Mid a length of -1.
+            ' Drops the trailing comma left by the loop. There is at least one selected row (checked
+            ' above), because an empty list would give Mid a length of -1.
             sql2 = Mid(sql2, 1, Len(sql2) - 1)
             sql2 = "delete from referencias where   pk in ( " & sql2 & ") "
             ProgressBar1.Value = Math.Min(ProgressBar1.Value + 25, ProgressBar1.Maximum)
@@ -69,7 +70,7 @@ Partial Public Class Referencias_Produtos
     ''' </summary>
     Private Sub ToolStripMenuItem2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem2.Click
         If Me.gridref.ColumnCount < 0 Then Exit Sub
-        If Me.gridref.RowCount < 0 Then Exit Sub
+        If Me.gridref.RowCount < 1 Then Exit Sub
         txtref_a.Text = Me.gridref.CurrentRow.Cells(4).Value.ToString()
         txtmont_a.Text = Me.gridref.CurrentRow.Cells(8).Value.ToString()
         txtaplica_a.Text = Me.gridref.CurrentRow.Cells(10).Value.ToString()
@@ -142,7 +143,7 @@ Partial Public Class Referencias_Produtos
         sql1 = "update referencias set usu_ref1 = '" & Replace(txtref_a.Text, "'", "''") & "', montadora =  '" & Replace(txtmont_a.Text, "'", "''") & "', aplica = '" & Replace(txtaplica_a.Text, "'", "''") & "', usu_modelocat = '" & Replace(txtmod_a.Text, "'", "''") & "', n_original = '" & Replace(txtori_a.Text, "'", "''") & "' where codpro = '" & Replace(txtarca_a.Text, "'", "''") & "' and pk = " & LiteralSql(txtpk.Text) & "   "
         ' This is the same edit mirrored into usu_tcat_net with that table's column names; usu_ref
         ' receives the original number.
-        sql2 = "update usu_tcat_net set (e075pro_usu_ref1) = '" & Replace(txtref_a.Text, "'", "''") & "', usu_montadora =  '" & Replace(txtmont_a.Text, "'", "''") & "',  usu_aplica = '" & Replace(txtaplica_a.Text, "'", "''") & "', usu_modelocat = '" & Replace(txtmod_a.Text, "'", "''") & "', usu_ref = '" & Replace(txtori_a.Text, "'", "''") & "' where usu_codpro = '" & Replace(txtarca_a.Text, "'", "''") & "' and pk = " & LiteralSql(txtpk.Text) & "   "
+        sql2 = "update usu_tcat_net set e075pro_usu_ref1 = '" & Replace(txtref_a.Text, "'", "''") & "', usu_montadora =  '" & Replace(txtmont_a.Text, "'", "''") & "',  usu_aplica = '" & Replace(txtaplica_a.Text, "'", "''") & "', usu_modelocat = '" & Replace(txtmod_a.Text, "'", "''") & "', usu_ref = '" & Replace(txtori_a.Text, "'", "''") & "' where usu_codpro = '" & Replace(txtarca_a.Text, "'", "''") & "' and pk = " & LiteralSql(txtpk.Text) & "   "
         str = "<b>N Dranotra:</b> " & gridref.CurrentRow.Cells(0).Value & "<br><b>Tipo:</b> " & gridref.CurrentRow.Cells(1).Value & "<br><b>Ref SB:</b> " & gridref.CurrentRow.Cells(4).Value & "<br><b>Ref CT:</b> " & gridref.CurrentRow.Cells(5).Value & "<br><b>Ref DV1:</b> " & gridref.CurrentRow.Cells(6).Value & "<br><b>Ref DV2:</b> " & gridref.CurrentRow.Cells(7).Value & "<br><b>Montadora:</b> " & gridref.CurrentRow.Cells(8).Value & "<br><b>N Original:</b> " & gridref.CurrentRow.Cells(9).Value & "<br><b>Aplicação:</b> " & gridref.CurrentRow.Cells(10).Value & "<br><b>Apl. Mod:</b> " & gridref.CurrentRow.Cells(11).Value & "<br><b>Medida(Int, Ext, Alt):</b> " & gridref.CurrentRow.Cells(12).Value & " x " & gridref.CurrentRow.Cells(13).Value & " x " & gridref.CurrentRow.Cells(14).Value & "<br><br>"
 
         altera_linha(sql2, str, sql1)

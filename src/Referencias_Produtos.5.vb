@@ -95,16 +95,16 @@ Partial Public Class Referencias_Produtos
         Obj_ = sheet.Range("E5", "L" & gridref.RowCount + 5)
         Obj_.NumberFormat = "@"
         Obj_ = sheet.Range("M5", "Q" & gridref.RowCount + 5)
-        Obj_.NumberFormat = "#.##0,00"
+        Obj_.NumberFormat = "#,##0.00"
         'data
         Obj_ = sheet.Range("T5", "T" & gridref.RowCount + 5)
-        Obj_.NumberFormat = "dd/mm/aaaa"
+        Obj_.NumberFormat = "dd/mm/yyyy"
         Obj_ = sheet.Range("V5", "V" & gridref.RowCount + 5)
-        Obj_.NumberFormat = "#.##0"
+        Obj_.NumberFormat = "#,##0"
         Obj_ = sheet.Range("W5", "W" & gridref.RowCount + 5)
-        Obj_.NumberFormat = "#.##0"
+        Obj_.NumberFormat = "#,##0"
         Obj_ = sheet.Range("X5", "X" & gridref.RowCount + 5)
-        Obj_.NumberFormat = "#.##0,0000"
+        Obj_.NumberFormat = "#,##0.0000"
 
         'cria corpo
         coluna = 0
@@ -134,7 +134,7 @@ Partial Public Class Referencias_Produtos
 
 
         Obj_ = sheet.Range("M5", "Q" & gridref.RowCount + 5)
-        Obj_.NumberFormat = "#.##0,00"
+        Obj_.NumberFormat = "#,##0.00"
 
 
         sheet.Range("B:D").Columns.AutoFit
@@ -149,7 +149,7 @@ Partial Public Class Referencias_Produtos
         TextSave.FileName = "Referencias_produtos.xls"
         TextSave.Filter = "Excel |*.xls"
         TextSave.Title = "Salvar"
-        TextSave.ShowDialog()
+        Dim resposta As DialogResult = TextSave.ShowDialog()
 
         GroupCarreg.Visible = False
         GroupBox1.Enabled = True
@@ -160,8 +160,9 @@ Partial Public Class Referencias_Produtos
         txtaplica.Enabled = True
         Button9.Enabled = True
 
-        ' FileFormat 56 is Excel's 97-2003 .xls format, matching the dialog filter.
-        wb.SaveAs(TextSave.FileName, FileFormat:=56)
+        ' FileFormat 56 is Excel's 97-2003 .xls format, matching the dialog filter. A cancelled dialog
+        ' saves nothing.
+        If resposta = Windows.Forms.DialogResult.OK Then wb.SaveAs(TextSave.FileName, FileFormat:=56) Else wb.Close(False)
         xls.Quit()
 
         ' After Quit, any process named like EXCEL with no main window title is ended. This is not
@@ -179,11 +180,12 @@ Partial Public Class Referencias_Produtos
 
         Exit Sub
 err_:
-        ' Every failure shows both the error and the Excel-not-installed notice, then unlocks the
-        ' inputs.
+        ' Every failure shows both the error and the Excel-not-installed notice, quits Excel if it
+        ' was started, then unlocks the inputs.
         MsgBox(CStr(Err.Number) & " - " & Err.Description)
 
         MsgBox("Para utilizar esse recurso é necessário o MICROSOFT EXCEL INSTALADO", 64)
+        If xls IsNot Nothing Then xls.Quit()
         GroupBox1.Enabled = True
         txtarca.Enabled = True
         txtref.Enabled = True

@@ -29,6 +29,10 @@ Public Class ExcelPasta
         Return planilha
     End Function
 
+    ''' <summary>Closes the workbook; unsaved, its cells are dropped.</summary>
+    Public Sub Close(Optional SaveChanges As Object = Nothing)
+    End Sub
+
     Public Sub SaveAs(arquivo As Object, Optional FileFormat As Object = Nothing)
         Dim celulas = planilha.Valores
         Dim ultimaLinha = If(celulas.Count = 0, 0, celulas.Keys.Max(Function(c) c.Item1))

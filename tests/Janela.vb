@@ -82,7 +82,12 @@ Module Janela
                         For Each entrada In caixa.Controls.OfType(Of TextBox)()
                             entrada.Text = texto
                         Next
-                        caixa.DialogResult = resposta
+                        ' A file dialog takes OK from its own button, which keeps the name chosen.
+                        If resposta = DialogResult.OK AndAlso TypeOf caixa.AcceptButton Is Button Then
+                            CType(caixa.AcceptButton, Button).PerformClick()
+                        Else
+                            caixa.DialogResult = resposta
+                        End If
                     End If
                 Next
             End Sub

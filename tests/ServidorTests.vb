@@ -73,6 +73,37 @@ Public Class ServidorTests
         End Using
     End Sub
 
+    ''' <summary>The served file missing (404), or the old file's backup name taken: dat.xdat stays, no success.</summary>
+    <Theory>
+    <InlineData(True)>
+    <InlineData(False)>
+    Public Sub FalhaNoDownloadOuNaTrocaMantemODatXdat(semArquivoServido As Boolean)
+        Dim antigo = BancoAntigo()
+        Dim servido = Path.Combine(Application.StartupPath, "../../../../stubs/www/catalogo/downloads/CATALOGO/dat2.xdat")
+        If semArquivoServido Then
+            File.Move(servido, servido & ".fora")
+        Else
+            For segundos = 0 To 30
+                File.WriteAllText(Path.Combine(Application.StartupPath, "dat" & Format(Now.AddSeconds(segundos), "dd-MM-yyyy HH.mm.ss") & ".xdat"), "")
+            Next
+        End If
+        Try
+            Using janela = JanelaAberta()
+                Dim vistas = Mensagens(Sub()
+                                           Clica(janela, "lbversao_Click")
+                                           Espera(Function() Not janela.lbdown.Text.StartsWith("Status: A"))
+                                       End Sub)
+                Assert.DoesNotContain("Atualizado com sucesso", vistas)
+                Assert.Single(vistas)
+                Assert.Equal("Status: Falhou !", janela.lbdown.Text)
+                Assert.Equal("banco", Campo(janela, "tipo_atualiza"))
+                Assert.Equal(antigo, File.ReadAllBytes(Path.Combine(Application.StartupPath, "dat.xdat")))
+            End Using
+        Finally
+            If semArquivoServido Then File.Move(servido & ".fora", servido)
+        End Try
+    End Sub
+
     <Fact>
     Public Sub FecharDuranteODownloadCancela()
         Dim antigo = BancoAntigo()
@@ -102,6 +133,10 @@ Public Class ServidorTests
                 Assert.Equal(1, Chama(janela, "verifica_versao"))
                 Assert.Equal("Você já está utilizando a versão mais nova", janela.lbversao.Text)
                 Assert.Equal(Color.Green, janela.lbversao.ForeColor)
+                ' Neither the LAN address nor the catalogue server has it: the third try fails too, and the user is told.
+                File.Delete(instalador)
+                Assert.Equal({"Impossível Atualizar automaticamente, por favor visite o site www.catalogo.example na area de downloads e baixe a nova versão"},
+                             Mensagens(Sub() Assert.Equal(1, Chama(janela, "verifica_versao"))))
             Finally
                 File.WriteAllBytes(instalador, original)
             End Try

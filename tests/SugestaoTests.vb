@@ -31,6 +31,21 @@ Public Class SugestaoTests
         End Using
     End Sub
 
+    ''' <summary>An empty grid (the search never ran), then a loaded grid with no row selected.</summary>
+    <Fact>
+    Public Sub MenuSemLinhaNaoFazNada()
+        NovoBanco()
+        Using janela = JanelaAberta()
+            Assert.Empty(Mensagens(Sub() Clica(janela, "ToolStripMenuItem1_Click"), DialogResult.Yes))
+            Clica(janela, "ToolStripMenuItem2_Click")
+            Assert.False(janela.GroupBoxalter.Visible)
+            Chama(janela, "consulta_referencias")
+            janela.gridref.ClearSelection()
+            Assert.Empty(Mensagens(Sub() Clica(janela, "ToolStripMenuItem1_Click"), DialogResult.Yes))
+            Assert.Equal(4, janela.gridref.RowCount)
+        End Using
+    End Sub
+
     <Theory>
     <InlineData(DialogResult.No, "1004 1003 1002 1001")>
     <InlineData(DialogResult.Yes, "1004 1003 1002")>

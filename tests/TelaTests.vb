@@ -30,6 +30,19 @@ Public Class TelaTests
     End Sub
 
     <Fact>
+    Public Sub ExportacaoCanceladaNaoGrava()
+        NovoBanco()
+        Dim arquivo = Path.Combine(Environment.CurrentDirectory, "Referencias_produtos.xls")
+        File.Delete(arquivo)
+        Using janela = NovaJanela()
+            Chama(janela, "consulta_referencias")
+            Assert.Equal({"Salvar"}, Mensagens(Sub() Clica(janela, "Button9_Click"), DialogResult.Cancel))
+            Assert.False(File.Exists(arquivo))
+            Assert.True(janela.Button9.Enabled)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub SiteDaEmpresaAbreNoExplorer()
         Dim registro = "/tmp/welriza-stand-ins.log"
         File.Delete(registro)
