@@ -82,9 +82,11 @@ Module Janela
                         For Each entrada In caixa.Controls.OfType(Of TextBox)()
                             entrada.Text = texto
                         Next
-                        ' A file dialog takes OK from its own button, which keeps the name chosen.
+                        ' A file dialog takes OK from its own button, which keeps the name chosen; clicked
+                        ' after this tick, so that a box that the click opens is answered too.
                         If resposta = DialogResult.OK AndAlso TypeOf caixa.AcceptButton Is Button Then
-                            CType(caixa.AcceptButton, Button).PerformClick()
+                            Dim botao = CType(caixa.AcceptButton, Button)
+                            caixa.BeginInvoke(New Action(AddressOf botao.PerformClick))
                         Else
                             caixa.DialogResult = resposta
                         End If

@@ -18,6 +18,11 @@ Public Class ServidorTests
         Return New WebClient().DownloadData(Catalogo & arquivo)
     End Function
 
+    ''' <summary>Where the stand-in serves arquivo from: stubs/www, seen from the tests' folder.</summary>
+    Private Shared Function NoServidor(arquivo As String) As String
+        Return Path.Combine(Application.StartupPath, "../../../../stubs/www/catalogo/downloads/CATALOGO", arquivo)
+    End Function
+
     <Fact>
     Public Sub InicioAvisaProgramaEBancoNovos()
         BancoAntigo()
@@ -54,6 +59,7 @@ Public Class ServidorTests
         For Each velho In Directory.GetFiles(Application.StartupPath, "dat*-*.xdat")
             File.Delete(velho)
         Next
+        File.Delete(Path.Combine(Environment.CurrentDirectory, "Referencias_produtos.xls"))
         Using janela = JanelaAberta()
             If depoisDeExportar Then Assert.Equal({"Salvar"}, Mensagens(Sub() Clica(janela, "Button9_Click")))
             Dim vistas = Mensagens(Sub()
@@ -79,7 +85,7 @@ Public Class ServidorTests
     <InlineData(False)>
     Public Sub FalhaNoDownloadOuNaTrocaMantemODatXdat(semArquivoServido As Boolean)
         Dim antigo = BancoAntigo()
-        Dim servido = Path.Combine(Application.StartupPath, "../../../../stubs/www/catalogo/downloads/CATALOGO/dat2.xdat")
+        Dim servido = NoServidor("dat2.xdat")
         If semArquivoServido Then
             File.Move(servido, servido & ".fora")
         Else
@@ -122,7 +128,7 @@ Public Class ServidorTests
 
     <Fact>
     Public Sub VersaoDoInstaladorDecideAAtualizacao()
-        Dim instalador = Path.Combine(Application.StartupPath, "../../../../stubs/www/catalogo/downloads/CATALOGO/instalador_welriza.exe")
+        Dim instalador = NoServidor("instalador_welriza.exe")
         Dim original = File.ReadAllBytes(instalador)
         Using janela = NovaJanela()
             Assert.Equal(0, Chama(janela, "verifica_versao"))
