@@ -82,11 +82,9 @@ Module Janela
                         For Each entrada In caixa.Controls.OfType(Of TextBox)()
                             entrada.Text = texto
                         Next
-                        ' A file dialog takes OK from its own button, which keeps the name chosen; clicked
-                        ' after this tick, so that a box that the click opens is answered too.
+                        ' A file dialog takes OK from its own button, which keeps the name chosen.
                         If resposta = DialogResult.OK AndAlso TypeOf caixa.AcceptButton Is Button Then
-                            Dim botao = CType(caixa.AcceptButton, Button)
-                            caixa.BeginInvoke(New Action(AddressOf botao.PerformClick))
+                            CType(caixa.AcceptButton, Button).PerformClick()
                         Else
                             caixa.DialogResult = resposta
                         End If

@@ -7,4 +7,7 @@ cd "$(dirname "$0")/.."
 dotnet build tests/welriza.Tests.vbproj -nologo -v q
 source stubs/env.sh
 cd tests/bin/Debug/net48
+# Mono's file dialog keeps the last folder saved to under ~/.mono: the tests start with none, so that the export's
+# save dialog opens on their own folder.
+export HOME="$(mktemp -d)"
 mono xunit.console.exe welriza.Tests.dll -parallel none "$@"
