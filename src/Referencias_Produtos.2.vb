@@ -73,7 +73,7 @@ Partial Public Class Referencias_Produtos
             If velocidadeDownload < 1 Then
                 lbvelocidade.Text = "Velocidade : " & "< 1 KB/s"
             Else
-                lbvelocidade.Text = "Velocidade : " & FormatNumber(velocidadeDownload / 1024, 2).ToString() & " KB/s"
+                lbvelocidade.Text = "Velocidade : " & FormatNumber(velocidadeDownload / 1024, 2) & " KB/s"
             End If
 
 
@@ -169,8 +169,8 @@ ferrotroca:
 
             tamanhoDownload = e.TotalBytesToReceive
 
-            lbbaixado.Text = "Baixados : " & FormatNumber(e.BytesReceived / 1024, 2).ToString() & " KB"
-            lbtamanho.Text = "Tamanho  : " & FormatNumber(e.TotalBytesToReceive / 1024, 2).ToString() & " KB"
+            lbbaixado.Text = "Baixados : " & FormatNumber(e.BytesReceived / 1024, 2) & " KB"
+            lbtamanho.Text = "Tamanho  : " & FormatNumber(e.TotalBytesToReceive / 1024, 2) & " KB"
             BytesAtuais = e.BytesReceived
         Catch ex As Exception
             MessageBox.Show(ex.Message, "  Info!", MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -293,8 +293,8 @@ sem:
 
         End With
     End Sub
-    Sub altera_linha(ByVal xpk, ByVal dados, ByVal cmd_up)
-        enviaMensagemEmail("xxxx", "xxxxxxx", "xxxxxxxxxxxxx", "", "EXEMPLO REF - Solicitacao de Alteração", dados & "<br><br><i>PK=" & xpk & "</i>", "xxxxxxxxxxxxx")
+    Sub altera_linha(ByVal sql_tcat, ByVal resumo, ByVal cmd_up)
+        enviaMensagemEmail("xxxx", "xxxxxxx", "xxxxxxxxxxxxx", "", "EXEMPLO REF - Solicitacao de Alteração", resumo & "<br><br><i>PK=" & sql_tcat & "</i>", "xxxxxxxxxxxxx")
         ProgressBar1.Value = ProgressBar1.Value + 10
 
         Dim CONN As OleDbConnection
@@ -329,8 +329,8 @@ sem:
         MsgBox("A sugestão de Alteração foi enviado com sucesso!")
 
     End Sub
-    Sub excluir_linha(ByVal xpk As String, ByVal dados As String, ByVal cmd_del As String)
-        enviaMensagemEmail("xxxxxxxxxxxx", "xxxxxxxx", "xxxxxx", "", "EXEMPLO REF - Solicitacao de Excluir", dados & "<br><br><i>PK=" & xpk & "</i>", "XXXXXXXXXXX")
+    Sub excluir_linha(ByVal sql_tcat As String, ByVal resumo As String, ByVal cmd_del As String)
+        enviaMensagemEmail("xxxxxxxxxxxx", "xxxxxxxx", "xxxxxx", "", "EXEMPLO REF - Solicitacao de Excluir", resumo & "<br><br><i>PK=" & sql_tcat & "</i>", "XXXXXXXXXXX")
         ProgressBar1.Value = ProgressBar1.Value + 10
 
         Dim CONN As OleDbConnection
@@ -364,9 +364,9 @@ sem:
     End Sub
     Function verifica_versao()
         Dim opcao As Object
-        Dim var As Integer
+        Dim tentativa As Integer
         opcao = 0
-        var = 0
+        tentativa = 0
         On Error GoTo tres_erros
         Application.DoEvents()
         lbversao.UseWaitCursor = True
@@ -379,19 +379,18 @@ sem:
         www2.DownloadFile("http://" & My.Settings.servidor_lan & "/catalogo/downloads/CATALOGO/instalador_welriza.exe", tempo & "instalador_welriza.exe")
         GoTo naoerro
 volta_erro:
-        var = 1
+        tentativa = 1
         www2.DownloadFile("http://catalogo.example/catalogo/downloads/CATALOGO/instalador_welriza.exe", tempo & "instalador_welriza.exe")
 
 naoerro:
         GoTo naoerro2
 volta_erro2:
-        var = 2
+        tentativa = 2
         www2.DownloadFile("http://catalogo.example/catalogo/downloads/CATALOGO/instalador_welriza.exe", tempo & "instalador_welriza.exe")
 
 naoerro2:
 
         Dim fileName As String = tempo & "instalador_welriza.exe"
-        Dim arquivoDestino As String = Application.StartupPath & "\welriza.exe"
         If System.IO.File.Exists(fileName) Then
 
             Dim verarc As FileVersionInfo = FileVersionInfo.GetVersionInfo(fileName)
@@ -412,8 +411,8 @@ naoerro2:
 
         Return (opcao)
 tres_erros:
-        If var = 0 Then Resume volta_erro
-        If var = 1 Then Resume volta_erro2
+        If tentativa = 0 Then Resume volta_erro
+        If tentativa = 1 Then Resume volta_erro2
         opcao = 1
         MsgBox("Impossível Atualizar automaticamente, por favor visite o site www.catalogo.example na area de downloads e baixe a nova versão")
         Return (opcao)
@@ -453,9 +452,6 @@ tres_erros:
 
         ' Create Smtp Client that sends the email 
         Dim smtpclient As New SmtpClient()
-
-
-        Dim message As New MailMessage()
 
         smtpclient.Credentials = New System.Net.NetworkCredential("XXXXXXXXXXXXXXX", "XXXXXXXXXX")
         smtpclient.Port = 587

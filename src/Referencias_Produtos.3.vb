@@ -8,12 +8,12 @@ Partial Public Class Referencias_Produtos
 
     Private Function filtro_medida(ByVal campo_sql, ByVal texto_tela)
         On Error GoTo erro
-        Dim o_texto_1 As Double = 0
-        Dim o_texto_2 As Double = 0
+        Dim minimo As Double = 0
+        Dim maximo As Double = 0
         Dim array_parte
         Dim p_percorre As Integer = 0
 
-        Dim senha_bkp As String
+        Dim filtro As String
         texto_tela = Replace(Trim(Replace(texto_tela, ".", ",")), " ", "")
 
         array_parte = Split(texto_tela, "-")
@@ -21,27 +21,27 @@ Partial Public Class Referencias_Produtos
         For Each parte In array_parte
 
             If p_percorre = 0 And IsNumeric(parte) Then
-                o_texto_1 = parte
+                minimo = parte
             End If
             If p_percorre = 1 And IsNumeric(parte) Then
-                o_texto_2 = parte
+                maximo = parte
             End If
 
             p_percorre = p_percorre + 1
 
         Next
-        senha_bkp = ""
+        filtro = ""
         If texto_tela <> "" Then
-            If p_percorre = 0 Or o_texto_2 = 0 Then
-                senha_bkp = " and a." & campo_sql & " >= " & Replace(o_texto_1, ",", ".") & " "
+            If p_percorre = 0 Or maximo = 0 Then
+                filtro = " and a." & campo_sql & " >= " & Replace(minimo, ",", ".") & " "
             Else
-                senha_bkp = " and a." & campo_sql & " >= " & Replace(o_texto_1, ",", ".") & " and a." & campo_sql & " <= " & Replace(o_texto_2, ",", ".") & "   "
+                filtro = " and a." & campo_sql & " >= " & Replace(minimo, ",", ".") & " and a." & campo_sql & " <= " & Replace(maximo, ",", ".") & "   "
             End If
         Else
-            senha_bkp = ""
+            filtro = ""
         End If
 
-        Return senha_bkp
+        Return filtro
 
 erro:
         MsgBox(Err.Number & " - " & Err.Description)
@@ -77,13 +77,13 @@ erro:
         Dim filtro_ref As String = ""
         Dim valores_filtro As New List(Of String)
 
-        Dim fff_se_mstr As String = txtref.Text
-        fff_se_mstr = Replace(Replace(Replace(Replace(Replace(fff_se_mstr, ",", ""), ".", ""), "-", ""), "/", ""), " ", "")
+        Dim referencia As String = txtref.Text
+        referencia = Replace(Replace(Replace(Replace(Replace(referencia, ",", ""), ".", ""), "-", ""), "/", ""), " ", "")
 
-        If (Trim(fff_se_mstr) <> "") Then
+        If (Trim(referencia) <> "") Then
             filtro_ref = " and ( (a.referencia1 like ?)  or (a.n_original2 like ?) or (a.referencia2 like ?) or (a.referencia3 like ?) or (a.referencia4 like ?) )  "
             For n As Integer = 1 To 5
-                valores_filtro.Add("%" & fff_se_mstr & "%")
+                valores_filtro.Add("%" & referencia & "%")
             Next
         End If
 
@@ -115,14 +115,14 @@ erro:
         cn2.ConnectionString = "Provider=Microsoft.Jet.OleDb.4.0; Data Source=" & Application.StartupPath & "\dat.xdat;Persist Security Info=False;Jet OLEDB:Database Password=YOUR_DB_PASSWORD"
         cn2.Open()
 
-        Dim bnc_usu As String = "a.codpro as [Nº Arca], a.modelo as [Tipo],  a.linha as [Linha], a.usu_subgrupo as [Grupo], a.usu_ref1 as [Nº Ref Sabó], a.usu_ref2 as [Nº Ref Corteco], a.usu_ref3 as [Nº Ref DV1], a.usu_ref4 as [Nº Ref DV2],  a.montadora as [Montadora], a.N_ORIGINAL as [Nº Original], a.APLICA as  [Aplicação], a.usu_modelocat as [Modelo Apl], a.diam_int as [Ø Int], a.diam_ext as [Ø Ext], a.altura_h as [Altura], a.diam_ext2 as [Ø Ext2], a.altura_h2 as [Altura 2], a.usu_orient as [Estrias], a.usu_mp_curta as [Material]  , a.usu_datlib as [Lançamento]   , a.pk, a.clafis as [Ncm], a.CODBAR as [CodBar], a.pesbru as [Peso Kg] "
+        Dim colunas As String = "a.codpro as [Nº Arca], a.modelo as [Tipo],  a.linha as [Linha], a.usu_subgrupo as [Grupo], a.usu_ref1 as [Nº Ref Sabó], a.usu_ref2 as [Nº Ref Corteco], a.usu_ref3 as [Nº Ref DV1], a.usu_ref4 as [Nº Ref DV2],  a.montadora as [Montadora], a.N_ORIGINAL as [Nº Original], a.APLICA as  [Aplicação], a.usu_modelocat as [Modelo Apl], a.diam_int as [Ø Int], a.diam_ext as [Ø Ext], a.altura_h as [Altura], a.diam_ext2 as [Ø Ext2], a.altura_h2 as [Altura 2], a.usu_orient as [Estrias], a.usu_mp_curta as [Material]  , a.usu_datlib as [Lançamento]   , a.pk, a.clafis as [Ncm], a.CODBAR as [CodBar], a.pesbru as [Peso Kg] "
 
-        Dim APLICA As String = "SELECT " & bnc_usu & " from referencias a where a.codpro=a.codpro  " & filtro_ref & medidas & filtro_data & " order by " & ordem_consulta & " "
+        Dim consulta As String = "SELECT " & colunas & " from referencias a where a.codpro=a.codpro  " & filtro_ref & medidas & filtro_data & " order by " & ordem_consulta & " "
 
         Try
             With Cmd
                 .CommandType = CommandType.Text
-                .CommandText = APLICA
+                .CommandText = consulta
                 .Connection = cn2
                 .Parameters.Clear()
                 For Each valor As String In valores_filtro
@@ -206,7 +206,7 @@ erro:
 
     End Sub
 
-    Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub Referencias_Produtos_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         On Error GoTo erro
 
         DefineTratamentoEventos()
@@ -310,10 +310,10 @@ erro:
 
 erro:
 
-        Dim senha As String
-        senha = InputBox("Digite seu Email para receber a Chave Serial")
-        If senha <> "" Then
-            enviaMensagemEmail("smtp.misaro.com.br", senha, "suporte", "suporte@misaro.com.br", "Solicitacao_de_serial", "ID_da_Maquina:" & Trim(Mid(ButtonSerial.Text, 34, 60)), "smtp.vertex.example")
+        Dim email As String
+        email = InputBox("Digite seu Email para receber a Chave Serial")
+        If email <> "" Then
+            enviaMensagemEmail("smtp.misaro.com.br", email, "suporte", "suporte@misaro.com.br", "Solicitacao_de_serial", "ID_da_Maquina:" & Trim(Mid(ButtonSerial.Text, 34, 60)), "smtp.vertex.example")
             MsgBox("Enviado com sucesso, você receberá o serial em seu email!")
         End If
 

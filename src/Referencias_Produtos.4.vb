@@ -3,7 +3,7 @@ Partial Public Class Referencias_Produtos
     Inherits System.Windows.Forms.Form
 
     Private Sub ToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem1.Click
-        Dim str As String = "", sql2 As String = "", str2 As String = ""
+        Dim sql_tcat As String = "", sql_ref As String = "", resumo As String = ""
         If Me.gridref.ColumnCount < 0 Then Exit Sub
         If Me.gridref.RowCount < 1 Then Exit Sub
         If Me.gridref.SelectedRows.Count < 1 Then Exit Sub
@@ -29,23 +29,23 @@ Partial Public Class Referencias_Produtos
                 ' Each key goes in front of the list with a trailing comma, so two rows with keys
                 ' 7 then 9 give " '9' , '7' ,". The summaries below are also prepended, so all
                 ' three list rows in reverse order of iteration.
-                sql2 = " " & LiteralSql(row.Cells(20).Value) & " ," & sql2
+                sql_ref = " " & LiteralSql(row.Cells(20).Value) & " ," & sql_ref
                 ' These delete statements are separated by <br> markers, not semicolons, and they
                 ' match on usu_codcat using the same cell 20 value as the referencias key.
-                str = "delete from usu_tcat_net where  usu_codcat= " & LiteralSql(row.Cells(20).Value) & " <br> " & str
+                sql_tcat = "delete from usu_tcat_net where  usu_codcat= " & LiteralSql(row.Cells(20).Value) & " <br> " & sql_tcat
 
-                str2 = "<b>N Dranotra:</b> " & row.Cells(0).Value & "<br><b>Mod:</b> " & row.Cells(1).Value & "<br><b>N RefSB:</b> " & row.Cells(4).Value & "<br><b>N RefCT:</b> " & row.Cells(5).Value & "<br><b>N RefDV:</b> " & row.Cells(6).Value & " / " & row.Cells(7).Value & "<br><b>Montadora:</b> " & row.Cells(8).Value & "<br><b>N Original:</b> " & row.Cells(9).Value & "<br><b>Aplicação:</b> " & row.Cells(10).Value & "<br><b>Apl. Mod:</b> " & row.Cells(11).Value & "<br><b>Medida(Int, Ext, Alt):</b> " & row.Cells(12).Value & " x " & row.Cells(13).Value & " x " & row.Cells(14).Value & "<br><br>" & str2
+                resumo = "<b>N Dranotra:</b> " & row.Cells(0).Value & "<br><b>Mod:</b> " & row.Cells(1).Value & "<br><b>N RefSB:</b> " & row.Cells(4).Value & "<br><b>N RefCT:</b> " & row.Cells(5).Value & "<br><b>N RefDV:</b> " & row.Cells(6).Value & " / " & row.Cells(7).Value & "<br><b>Montadora:</b> " & row.Cells(8).Value & "<br><b>N Original:</b> " & row.Cells(9).Value & "<br><b>Aplicação:</b> " & row.Cells(10).Value & "<br><b>Apl. Mod:</b> " & row.Cells(11).Value & "<br><b>Medida(Int, Ext, Alt):</b> " & row.Cells(12).Value & " x " & row.Cells(13).Value & " x " & row.Cells(14).Value & "<br><br>" & resumo
                 gridref.Rows.Remove(row)
             Next
             ' Drops the trailing comma left by the loop. There is at least one selected row (checked
             ' above), because an empty list would give Mid a length of -1.
-            sql2 = Mid(sql2, 1, Len(sql2) - 1)
-            sql2 = "delete from referencias where   pk in ( " & sql2 & ") "
+            sql_ref = Mid(sql_ref, 1, Len(sql_ref) - 1)
+            sql_ref = "delete from referencias where   pk in ( " & sql_ref & ") "
             ProgressBar1.Value = Math.Min(ProgressBar1.Value + 25, ProgressBar1.Maximum)
 
-            ' The argument order differs from altera_linha: here it is the usu_tcat_net text, the
-            ' HTML summary, then the referencias statement.
-            excluir_linha(str, str2, sql2)
+            ' As in altera_linha, the arguments are the usu_tcat_net statements, the HTML summary, then
+            ' the referencias statement.
+            excluir_linha(sql_tcat, resumo, sql_ref)
 
             TXTQTD.Text = "Registros Localizados: 0"
             TXTQTD.Text = "Registros Localizados: " & gridref.RowCount.ToString
@@ -60,7 +60,7 @@ Partial Public Class Referencias_Produtos
         Return "'" & Replace(Convert.ToString(valor), "'", "''") & "'"
     End Function
 
-    Private Sub TextBox2_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtmont_a.TextChanged
+    Private Sub txtmont_a_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtmont_a.TextChanged
 
     End Sub
 
@@ -115,7 +115,7 @@ Partial Public Class Referencias_Produtos
     End Sub
 
     Private Sub Button3_Click_2(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
-        Dim sql1 As String, sql2 As String, str As String = ""
+        Dim sql_ref As String, sql_tcat As String, resumo As String = ""
         Application.DoEvents()
         ProgressBar1.Maximum = 100
         ProgressBar1.Value = 0
@@ -140,13 +140,13 @@ Partial Public Class Referencias_Produtos
 
         ' The row must match on both codpro (cell 0) and pk, so editing txtarca_a or txtpk changes
         ' which row is updated.
-        sql1 = "update referencias set usu_ref1 = '" & Replace(txtref_a.Text, "'", "''") & "', montadora =  '" & Replace(txtmont_a.Text, "'", "''") & "', aplica = '" & Replace(txtaplica_a.Text, "'", "''") & "', usu_modelocat = '" & Replace(txtmod_a.Text, "'", "''") & "', n_original = '" & Replace(txtori_a.Text, "'", "''") & "' where codpro = '" & Replace(txtarca_a.Text, "'", "''") & "' and pk = " & LiteralSql(txtpk.Text) & "   "
+        sql_ref = "update referencias set usu_ref1 = '" & Replace(txtref_a.Text, "'", "''") & "', montadora =  '" & Replace(txtmont_a.Text, "'", "''") & "', aplica = '" & Replace(txtaplica_a.Text, "'", "''") & "', usu_modelocat = '" & Replace(txtmod_a.Text, "'", "''") & "', n_original = '" & Replace(txtori_a.Text, "'", "''") & "' where codpro = '" & Replace(txtarca_a.Text, "'", "''") & "' and pk = " & LiteralSql(txtpk.Text) & "   "
         ' This is the same edit mirrored into usu_tcat_net with that table's column names; usu_ref
         ' receives the original number.
-        sql2 = "update usu_tcat_net set e075pro_usu_ref1 = '" & Replace(txtref_a.Text, "'", "''") & "', usu_montadora =  '" & Replace(txtmont_a.Text, "'", "''") & "',  usu_aplica = '" & Replace(txtaplica_a.Text, "'", "''") & "', usu_modelocat = '" & Replace(txtmod_a.Text, "'", "''") & "', usu_ref = '" & Replace(txtori_a.Text, "'", "''") & "' where usu_codpro = '" & Replace(txtarca_a.Text, "'", "''") & "' and pk = " & LiteralSql(txtpk.Text) & "   "
-        str = "<b>N Dranotra:</b> " & gridref.CurrentRow.Cells(0).Value & "<br><b>Tipo:</b> " & gridref.CurrentRow.Cells(1).Value & "<br><b>Ref SB:</b> " & gridref.CurrentRow.Cells(4).Value & "<br><b>Ref CT:</b> " & gridref.CurrentRow.Cells(5).Value & "<br><b>Ref DV1:</b> " & gridref.CurrentRow.Cells(6).Value & "<br><b>Ref DV2:</b> " & gridref.CurrentRow.Cells(7).Value & "<br><b>Montadora:</b> " & gridref.CurrentRow.Cells(8).Value & "<br><b>N Original:</b> " & gridref.CurrentRow.Cells(9).Value & "<br><b>Aplicação:</b> " & gridref.CurrentRow.Cells(10).Value & "<br><b>Apl. Mod:</b> " & gridref.CurrentRow.Cells(11).Value & "<br><b>Medida(Int, Ext, Alt):</b> " & gridref.CurrentRow.Cells(12).Value & " x " & gridref.CurrentRow.Cells(13).Value & " x " & gridref.CurrentRow.Cells(14).Value & "<br><br>"
+        sql_tcat = "update usu_tcat_net set e075pro_usu_ref1 = '" & Replace(txtref_a.Text, "'", "''") & "', usu_montadora =  '" & Replace(txtmont_a.Text, "'", "''") & "',  usu_aplica = '" & Replace(txtaplica_a.Text, "'", "''") & "', usu_modelocat = '" & Replace(txtmod_a.Text, "'", "''") & "', usu_ref = '" & Replace(txtori_a.Text, "'", "''") & "' where usu_codpro = '" & Replace(txtarca_a.Text, "'", "''") & "' and pk = " & LiteralSql(txtpk.Text) & "   "
+        resumo = "<b>N Dranotra:</b> " & gridref.CurrentRow.Cells(0).Value & "<br><b>Tipo:</b> " & gridref.CurrentRow.Cells(1).Value & "<br><b>Ref SB:</b> " & gridref.CurrentRow.Cells(4).Value & "<br><b>Ref CT:</b> " & gridref.CurrentRow.Cells(5).Value & "<br><b>Ref DV1:</b> " & gridref.CurrentRow.Cells(6).Value & "<br><b>Ref DV2:</b> " & gridref.CurrentRow.Cells(7).Value & "<br><b>Montadora:</b> " & gridref.CurrentRow.Cells(8).Value & "<br><b>N Original:</b> " & gridref.CurrentRow.Cells(9).Value & "<br><b>Aplicação:</b> " & gridref.CurrentRow.Cells(10).Value & "<br><b>Apl. Mod:</b> " & gridref.CurrentRow.Cells(11).Value & "<br><b>Medida(Int, Ext, Alt):</b> " & gridref.CurrentRow.Cells(12).Value & " x " & gridref.CurrentRow.Cells(13).Value & " x " & gridref.CurrentRow.Cells(14).Value & "<br><br>"
 
-        altera_linha(sql2, str, sql1)
+        altera_linha(sql_tcat, resumo, sql_ref)
     End Sub
     Private Sub BackgroundWorker1_DoWork(ByVal sender As System.Object, ByVal e As System.ComponentModel.DoWorkEventArgs)
 

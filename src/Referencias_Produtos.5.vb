@@ -7,8 +7,8 @@ Partial Public Class Referencias_Produtos
 
         On Error GoTo err_
 
-        Dim Obj_ As Object
-        Dim Obj_wsheet1 As Object
+        Dim faixa As Object
+        Dim linha As Object
 
         ' The inputs stay locked while DoEvents runs during the export. Changing txtlanc would
         ' otherwise call CarregaDados and reload the grid mid-export.
@@ -79,7 +79,7 @@ Partial Public Class Referencias_Produtos
         For coluna = 0 To gridref.ColumnCount - 1
             ' Only the first 24 grid columns are exported, matching sheet columns A to X.
             If coluna < 24 Then
-                sheet.Cells(4, coluna + 1) = gridref.Columns.Item(coluna).Name.ToString
+                sheet.Cells(4, coluna + 1) = gridref.Columns.Item(coluna).Name
                 sheet.cells(4, coluna + 1).font.bold = True
                 sheet.cells(4, coluna + 1).Interior.ColorIndex = 15
                 ProgressBar1.Value = ProgressBar1.Value + 1
@@ -92,29 +92,29 @@ Partial Public Class Referencias_Produtos
         ' Text formats are applied before the values are written, so Excel keeps E:L as entered
         ' instead of converting them. Data starts at row 5, below the titles and the header in row
         ' 4.
-        Obj_ = sheet.Range("E5", "L" & gridref.RowCount + 5)
-        Obj_.NumberFormat = "@"
-        Obj_ = sheet.Range("M5", "Q" & gridref.RowCount + 5)
-        Obj_.NumberFormat = "#,##0.00"
+        faixa = sheet.Range("E5", "L" & gridref.RowCount + 5)
+        faixa.NumberFormat = "@"
+        faixa = sheet.Range("M5", "Q" & gridref.RowCount + 5)
+        faixa.NumberFormat = "#,##0.00"
         'data
-        Obj_ = sheet.Range("T5", "T" & gridref.RowCount + 5)
-        Obj_.NumberFormat = "dd/mm/yyyy"
-        Obj_ = sheet.Range("V5", "V" & gridref.RowCount + 5)
-        Obj_.NumberFormat = "#,##0"
-        Obj_ = sheet.Range("W5", "W" & gridref.RowCount + 5)
-        Obj_.NumberFormat = "#,##0"
-        Obj_ = sheet.Range("X5", "X" & gridref.RowCount + 5)
-        Obj_.NumberFormat = "#,##0.0000"
+        faixa = sheet.Range("T5", "T" & gridref.RowCount + 5)
+        faixa.NumberFormat = "dd/mm/yyyy"
+        faixa = sheet.Range("V5", "V" & gridref.RowCount + 5)
+        faixa.NumberFormat = "#,##0"
+        faixa = sheet.Range("W5", "W" & gridref.RowCount + 5)
+        faixa.NumberFormat = "#,##0"
+        faixa = sheet.Range("X5", "X" & gridref.RowCount + 5)
+        faixa.NumberFormat = "#,##0.0000"
 
         'cria corpo
         coluna = 0
 
-        For Obj_wsheet1 = 0 To gridref.RowCount - 1
+        For linha = 0 To gridref.RowCount - 1
             For coluna = 0 To gridref.ColumnCount - 1
                 If coluna < 24 Then
                     ' The row offset of 5 must match the formatted ranges above and the border
                     ' range below.
-                    sheet.Cells(Obj_wsheet1 + 5, coluna + 1) = gridref.Item(coluna, Obj_wsheet1).Value
+                    sheet.Cells(linha + 5, coluna + 1) = gridref.Item(coluna, linha).Value
                     ProgressBar1.Value = ProgressBar1.Value + 1
                     System.Windows.Forms.Application.DoEvents()
                 End If
@@ -133,8 +133,8 @@ Partial Public Class Referencias_Produtos
         sheet.Columns(21).ClearContents
 
 
-        Obj_ = sheet.Range("M5", "Q" & gridref.RowCount + 5)
-        Obj_.NumberFormat = "#,##0.00"
+        faixa = sheet.Range("M5", "Q" & gridref.RowCount + 5)
+        faixa.NumberFormat = "#,##0.00"
 
 
         sheet.Range("B:D").Columns.AutoFit
@@ -182,9 +182,9 @@ Partial Public Class Referencias_Produtos
 err_:
         ' Every failure shows both the error and the Excel-not-installed notice, quits Excel if it
         ' was started, then unlocks the inputs.
-        MsgBox(CStr(Err.Number) & " - " & Err.Description)
+        MsgBox(Err.Number & " - " & Err.Description)
 
-        MsgBox("Para utilizar esse recurso é necessário o MICROSOFT EXCEL INSTALADO", 64)
+        MsgBox("Para utilizar esse recurso é necessário o MICROSOFT EXCEL INSTALADO", MsgBoxStyle.Information)
         If xls IsNot Nothing Then xls.Quit()
         GroupBox1.Enabled = True
         txtarca.Enabled = True
@@ -202,7 +202,7 @@ err_:
         End If
     End Sub
 
-    Private Sub TextBox6_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtemail.TextChanged
+    Private Sub txtemail_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtemail.TextChanged
 
     End Sub
 
@@ -249,7 +249,7 @@ err_:
 
 er:
         ' A failed send unlocks the same controls and reloads data, exactly as success does.
-        MsgBox(CStr(Err.Number) & " - " & Err.Description)
+        MsgBox(Err.Number & " - " & Err.Description)
         Group_FORMULA.Visible = False
         Button12.Enabled = True
         Label16.Enabled = True
